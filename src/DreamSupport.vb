@@ -67,7 +67,7 @@ Public Class frmMain
         Dim unique_id As String = Guid.NewGuid.ToString
         Dim url As String
 
-        url = "https://api.dreamhost.com/"
+        url = My.Settings.apiUrl
         url = url & "?username=" & System.Web.HttpUtility.UrlEncode(user)
         url = url & "&key=" & apikey
         url = url & "&cmd=" & cmd

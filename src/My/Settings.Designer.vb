@@ -67,6 +67,15 @@ Namespace My
                 Me("apiKey") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://api.dreamhost.com/")>  _
+        Public ReadOnly Property apiUrl() As String
+            Get
+                Return CType(Me("apiUrl"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
