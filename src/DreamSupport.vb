@@ -97,6 +97,8 @@ Public Class frmMain
         End If
 
         Me.Hide()
+        ' Lets the hide reach the screen before Shell blocks this thread.
+        Application.DoEvents()
         If selected.port = "5500" Then
             spawn = "-connect " & selected.host
         Else
