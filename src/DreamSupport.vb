@@ -75,8 +75,13 @@ Public Class frmMain
 
         Dim request As New WinHttp.WinHttpRequest
         ' Synchronous, so this blocks the UI thread until the reply arrives.
-        request.Open("GET", url, False)
-        request.Send()
+        ' An unreachable service answers "error", so processDNS retries and then gives up.
+        Try
+            request.Open("GET", url, False)
+            request.Send()
+        Catch
+            Return "error"
+        End Try
         Return request.ResponseText
     End Function
     Private Sub initiateConnection()

@@ -73,7 +73,7 @@ Partial Class frmHelp
         Me.AcceptButton = Me.OKButton
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.CancelButton = Me.CancelButton
+        MyBase.CancelButton = Me.CancelButton
         Me.ClientSize = New System.Drawing.Size(365, 240)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TextBox1)

@@ -67,13 +67,15 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub GivesUpAfterSixErrorAnswersAndEnds()
-        Using api As New FakeApi("error" & vbLf & "wrong key"), program As New RunningProgram(api.Url)
-            program.Window("Error connecting to the internet")
-            Assert.Equal(6, api.Requests)
-            program.Click(program.Window("OK"), 10, 10)
-            Assert.True(program.Ends())
-        End Using
+    Public Sub GivesUpAfterSixErrorAnswersOrWhenApiUnreachableAndEnds()
+        For Each reachable As Boolean In {True, False}
+            Using api As New FakeApi("error" & vbLf & "wrong key"), program As New RunningProgram(If(reachable, api.Url, "http://127.0.0.1:" & FakeApi.FreePort() & "/"))
+                program.Window("Error connecting to the internet")
+                Assert.Equal(If(reachable, 6, 0), api.Requests)
+                program.Click(program.Window("OK"), 10, 10)
+                Assert.True(program.Ends())
+            End Using
+        Next
     End Sub
 
     <Fact>
