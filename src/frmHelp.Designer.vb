@@ -10,8 +10,8 @@ Partial Class frmHelp
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents OKButton As System.Windows.Forms.Button
-    Friend WithEvents CancelButton As System.Windows.Forms.Button
+    Friend WithEvents OK_Button As System.Windows.Forms.Button
+    Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
 
@@ -23,28 +23,28 @@ Partial Class frmHelp
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.OKButton = New System.Windows.Forms.Button
-        Me.CancelButton = New System.Windows.Forms.Button
+        Me.OK_Button = New System.Windows.Forms.Button
+        Me.Cancel_Button = New System.Windows.Forms.Button
         Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.SuspendLayout()
         '
-        'OKButton
+        'OK_Button
         '
-        Me.OKButton.Location = New System.Drawing.Point(197, 205)
-        Me.OKButton.Name = "OKButton"
-        Me.OKButton.Size = New System.Drawing.Size(75, 23)
-        Me.OKButton.TabIndex = 0
-        Me.OKButton.Text = "OK"
+        Me.OK_Button.Location = New System.Drawing.Point(197, 205)
+        Me.OK_Button.Name = "OK_Button"
+        Me.OK_Button.Size = New System.Drawing.Size(75, 23)
+        Me.OK_Button.TabIndex = 0
+        Me.OK_Button.Text = "OK"
         '
-        'CancelButton
+        'Cancel_Button
         '
-        Me.CancelButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.CancelButton.Location = New System.Drawing.Point(278, 205)
-        Me.CancelButton.Name = "CancelButton"
-        Me.CancelButton.Size = New System.Drawing.Size(75, 23)
-        Me.CancelButton.TabIndex = 1
-        Me.CancelButton.Text = "Cancel"
+        Me.Cancel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Cancel_Button.Location = New System.Drawing.Point(278, 205)
+        Me.Cancel_Button.Name = "Cancel_Button"
+        Me.Cancel_Button.Size = New System.Drawing.Size(75, 23)
+        Me.Cancel_Button.TabIndex = 1
+        Me.Cancel_Button.Text = "Cancel"
         '
         'TextBox1
         '
@@ -70,15 +70,15 @@ Partial Class frmHelp
         '
         'frmHelp
         '
-        Me.AcceptButton = Me.OKButton
+        Me.AcceptButton = Me.OK_Button
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        MyBase.CancelButton = Me.CancelButton
+        Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New System.Drawing.Size(365, 240)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.TextBox1)
-        Me.Controls.Add(Me.OKButton)
-        Me.Controls.Add(Me.CancelButton)
+        Me.Controls.Add(Me.OK_Button)
+        Me.Controls.Add(Me.Cancel_Button)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -4,7 +4,7 @@ Partial Class frmHelp
     ''' <summary>
     ''' Only closes the dialog; frmMain opens it with ShowDialog.
     ''' </summary>
-    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKButton.Click
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.Close()
     End Sub
 

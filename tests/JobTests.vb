@@ -50,7 +50,7 @@ Public Class JobTests
                             Dim help As frmHelp = Application.OpenForms.OfType(Of frmHelp)().Single()
                             If ticks = 1 Then
                                 openModal = help.Visible AndAlso help.Modal
-                                If closeWithOk Then help.OKButton.PerformClick() Else help.CancelButton.PerformClick()
+                                If closeWithOk Then help.OK_Button.PerformClick() Else help.Cancel_Button.PerformClick()
                             Else
                                 help.Close()
                             End If
