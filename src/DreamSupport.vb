@@ -37,22 +37,22 @@ Public Class frmMain
 
             Dim record As String
             Dim fields() As String
-            Dim comment As String = "Support:"
+            Dim prefix As String = "Support:"
 
             For Each record In records
                 If record <> "" Then
                     fields = record.Split(vbTab)
                     ' Only records whose sixth field starts with "Support:" are listed.
-                    If fields(5) <> "" AndAlso fields(5).Length >= comment.Length AndAlso fields(5).Substring(0, comment.Length) = comment Then
+                    If fields(5) <> "" AndAlso fields(5).Length >= prefix.Length AndAlso fields(5).Substring(0, prefix.Length) = prefix Then
                         Dim my_server As New SupportServer
                         ' Example: "Support:Desk 3|5901" gives name "Desk 3" and port 5901;
                         ' without "|" the port stays 5500.
                         If fields(5).Contains("|") Then
-                            Dim more As String = fields(5).Substring(comment.Length)
-                            my_server.name = more.Split("|"c)(0)
-                            my_server.port = more.Split("|"c)(1)
+                            Dim nameAndPort As String = fields(5).Substring(prefix.Length)
+                            my_server.name = nameAndPort.Split("|"c)(0)
+                            my_server.port = nameAndPort.Split("|"c)(1)
                         Else
-                            my_server.name = fields(5).Substring(comment.Length)
+                            my_server.name = fields(5).Substring(prefix.Length)
                         End If
 
                         my_server.host = fields(2)
@@ -89,10 +89,10 @@ Public Class frmMain
             MsgBox("No server selected!", MsgBoxStyle.Critical)
             Exit Sub
         End If
-        Dim neat As String
-        Dim spawn As String
+        Dim appFolder As String
+        Dim arguments As String
         Dim selected As SupportServer = CType(lstSupportServers.Items(lstSupportServers.SelectedIndex), SupportServer)
-        neat = Application.StartupPath
+        appFolder = Application.StartupPath
 
         ' The host goes straight into a command line, so spaces or quotes would split or break the
         ' arguments.
@@ -104,13 +104,13 @@ Public Class frmMain
         Me.Hide()
         ' Lets the hide reach the screen before Shell blocks this thread.
         Application.DoEvents()
-        If selected.port = "5500" Then
-            spawn = "-connect " & selected.host
+        If selected.port = 5500 Then
+            arguments = "-connect " & selected.host
         Else
-            spawn = "-connect " & selected.host & "::" & selected.port
+            arguments = "-connect " & selected.host & "::" & selected.port
         End If
         ' Waits until winvnc.exe exits before the message and shutdown.
-        Shell(neat & "\vnc\winvnc.exe " & spawn, AppWinStyle.NormalFocus, True)
+        Shell(appFolder & "\vnc\winvnc.exe " & arguments, AppWinStyle.NormalFocus, True)
 
         MsgBox("Support Session has been terminated.", MsgBoxStyle.Information, "Support Ended")
 
@@ -132,7 +132,7 @@ Public Class SupportServer
     ''' <summary>
     ''' The ListBox shows this text for each item.
     ''' </summary>
-    Overrides Function toString() As String
+    Overrides Function ToString() As String
         Return name
     End Function
 End Class
